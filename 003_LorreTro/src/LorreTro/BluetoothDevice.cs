@@ -155,7 +155,7 @@ namespace LorreTro
         public BluetoothDeviceInfo[] Discover()
         {
             BluetoothClient btClient = new BluetoothClient();
-            return btClient.DiscoverDevices();  
+            return System.Linq.Enumerable.ToArray(btClient.DiscoverDevices());  
          }
 
         /// <summary>

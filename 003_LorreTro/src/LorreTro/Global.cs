@@ -10,6 +10,7 @@ using System.Xml.Serialization;
 using System.Runtime.InteropServices;
 using System.Security.Cryptography;
 using System.Collections;
+using System.Diagnostics;
 using NorleRio;
 using Symbol.ResourceCoordination;
 
@@ -932,7 +933,7 @@ namespace LorreTro
 
                             if (bSuccess)
                             {
-                                Process.CreateProcess(string.Format(@"{0}\TundraUpdate.exe", FileUtil.ApplicationPath()), "");
+                                Process.Start(string.Format(@"{0}\TundraUpdate.exe", FileUtil.ApplicationPath()), "");
 
                                 Application.Exit();
                             }

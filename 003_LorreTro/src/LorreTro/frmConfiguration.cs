@@ -8,7 +8,6 @@ using Microsoft.Win32;
 using Symbol.Barcode;
 using NorleRio;
 using InTheHand.Net;
-using InTheHand.Net.Ports;
 using LorreTro.TODWebReference;
 
 namespace LorreTro

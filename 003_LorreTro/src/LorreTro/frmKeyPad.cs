@@ -328,7 +328,7 @@ namespace LorreTro
         private void txtEntry_KeyPress(object sender, System.Windows.Forms.KeyPressEventArgs e)
         {
             // Filters only keys typed into the box itself. Other entry types are not filtered.
-            if (entryType == Keypop.EntryType.ANYTHING)
+            if (entryType == Keypop.EntryType.ALL)
             {
                 Global.AlphaNumOnly(e);
             }

@@ -69,7 +69,7 @@ namespace LorreTro
 		{		
 			// A failed check leaves the list and the count untouched, so only entries that pass
 			// are ever confirmed.
-			if(Global.MiviDex(trackno) == false)
+			if(Global.UPSCheckSum(trackno) == false)
 			{
 				// Play Alarm
 				Global.PlayAlarm(Global.SoundTypes.ERROR);

@@ -18,7 +18,7 @@ namespace NorleRio {
 		// Load config file.
 		//
 		private void ReadConfig(string filePath) {
-			string filePath_default = Assembly.GetExecutingAssembly().GetName().CodeBase + ".config";
+			string filePath_default = Assembly.GetExecutingAssembly().Location + ".config";
 			if (filePath == null) filePath = filePath_default;
 
 			_filePath = filePath;

@@ -1,0 +1,5 @@
+// PLACEHOLDER (skeleton)
+namespace LorreTro
+{
+    public class PhoneRadio { }
+}

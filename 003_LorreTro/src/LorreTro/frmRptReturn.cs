@@ -1,0 +1,6 @@
+// PLACEHOLDER (skeleton)
+using System.Windows.Forms;
+namespace LorreTro
+{
+    public class frmRptReturn : Form { }
+}

@@ -1,0 +1,6 @@
+// PLACEHOLDER (skeleton)
+namespace LorreTro
+{
+    public class myService : TPDWebReference.TPDService { public void RaiseGPRSConnection() { } }
+    public class myTODService : TODWebReference.TODService { }
+}
