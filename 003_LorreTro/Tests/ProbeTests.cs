@@ -5,13 +5,11 @@ namespace LorreTro.Tests
     public class ProbeTests
     {
         [Fact]
-        public void MessageBoxIsAnswered()
+        public void SplashBuilds()
         {
-            using (var d = new Dialogs())
-            {
-                var r = MessageBox.Show("hello there", "title");
-                Assert.Contains(d.Seen, s => s.Contains("hello there"));
-            }
+            var f = new frmSplash();
+            Assert.NotNull(Dialogs.Field<PictureButton>(f, "btnDone").Image);
+            Assert.Equal("Welcome", Dialogs.Field<Label>(f, "lblMethod").Text.Substring(0,7));
         }
     }
 }
