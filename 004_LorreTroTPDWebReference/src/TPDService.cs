@@ -4,6 +4,7 @@ namespace LorreTro.TPDWebReference
     public class LocationCfgRequest : XmlRequest { }
     public class RetailInventoryRequest : XmlRequest { }
     public class RetailInventoryResponse : XmlResponse { public XmlInvItem[] invItems; }
+    [System.Web.Services.WebServiceBindingAttribute(Name = "TPDSoap11", Namespace = "http://wwwapps.ups.com/tpd/tpd.xsd")]
     public class TPDService : System.Web.Services.Protocols.SoapHttpClientProtocol
     {
         public BuildingScanResponse BuildingScan(BuildingScanRequest r) { throw new System.NotImplementedException(); }
