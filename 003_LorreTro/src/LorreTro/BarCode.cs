@@ -1,14 +1,38 @@
-// PLACEHOLDER (skeleton)
 using System;
 using Symbol.Barcode;
+
 namespace LorreTro
 {
+    /// <summary>
+    /// The one scanner a form uses. StartRead arms a single read; its decode calls the handler,
+    /// which takes the data from MyReader.GetNextReaderData() and arms the next read itself.
+    /// After ShutDown every call but InitReader does nothing; InitReader makes a new reader.
+    /// </summary>
     public class BarCode
     {
         public Reader MyReader;
-        public bool InitReader(EventHandler handler) { return false; }
-        public void StartRead(EventHandler handler) { }
-        public void StopRead() { }
-        public void ShutDown() { }
+
+        public bool InitReader(EventHandler handler)
+        {
+            // The handler comes with each StartRead.
+            MyReader = new Reader();
+            return true;
+        }
+
+        public void StartRead(EventHandler handler)
+        {
+            if (MyReader != null) MyReader.Read(handler);
+        }
+
+        public void StopRead()
+        {
+            if (MyReader != null) MyReader.Cancel();
+        }
+
+        public void ShutDown()
+        {
+            if (MyReader != null) MyReader.Dispose();
+            MyReader = null;
+        }
     }
 }
