@@ -28,7 +28,8 @@ namespace LorreTro.Tests
         [Fact]
         public void LocationUnlockedByLoginAndSavedWhenValid()
         {
-            MyAppSettings.Default.Commissioned = false;
+            // A commissioned device's location is locked until the admin login.
+            MyAppSettings.Default.Commissioned = true;
             MyAppSettings.Default.Location = "";
             using (var config = new frmConfiguration())
             {

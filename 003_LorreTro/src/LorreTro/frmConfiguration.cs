@@ -89,11 +89,13 @@ namespace LorreTro
 			lblAddrCity.Text	= MyAppSettings.Default.AddressCity + ", " + MyAppSettings.Default.AddressProvince;
 			lblAddrPostal.Text	= MyAppSettings.Default.AddressCountry + " " + MyAppSettings.Default.AddressPostal;
 
-			// A commissioned device hides the button. The location stays locked until Edit's
-			// administrator login unlocks it.
+			// A commissioned device hides the button and locks the location; Edit can unlock the
+			// location again after an administrator login.
 			btnCommission.Visible = !MyAppSettings.Default.Commissioned;
 			if (!MyAppSettings.Default.Commissioned)
 				btnCommission.Enabled = true;
+
+			txtLocation.Enabled	= !MyAppSettings.Default.Commissioned;
 		}
 		//--------------------------------------------------------------------
 		private void btnOK_Click(object sender, EventArgs e)
