@@ -132,7 +132,7 @@ namespace LorreTro.Tests
         }
 
         [Fact]
-        public void CustomerPickUpStopIsUploadedAndTakesThePackageOut()
+        public void CustomerPickUpStopIsUploadedWithItsSignatureAndTakesThePackageOut()
         {
             Commission("RT0003");
             Scan("1Z0000000000000022", "ZP  TZ", DateTime.Now.AddDays(-1));
@@ -147,7 +147,7 @@ namespace LorreTro.Tests
             var cmd = DbFunc.CreateConnection().CreateCommand();
             cmd.CommandText = "UPDATE stop SET points = @sig";
             cmd.Parameters.Add(new System.Data.SqlServerCe.SqlCeParameter("@sig", System.Data.SqlDbType.Image));
-            cmd.Parameters["@sig"].Value = new byte[] { 1, 0, 2, 0, 3, 0, 4, 0 };
+            cmd.Parameters["@sig"].Value = new byte[] { 2, 10, 20, 30, 40 };  // one stroke of two points
             cmd.ExecuteNonQuery();
             int stopid = stmt.ExecuteScalar("SELECT max(stopid) FROM stop");
             helper.Clear();
@@ -164,7 +164,7 @@ namespace LorreTro.Tests
             Assert.Equal(0, stmt.ExecuteScalar("SELECT count(*) FROM package"));
             Assert.Null(Report("1Z0000000000000022"));
             Assert.Contains(File.ReadAllLines(Path.Combine(ServerDir, "state.txt")),
-                l => l.StartsWith("E\tRT0003\t1Z0000000000000022\tKB\t") && l.Contains("\tA1B2C3\tID%20DRIVER%20LIC\t"));
+                l => l.StartsWith("E\tRT0003\t1Z0000000000000022\tKB\t") && l.EndsWith("\tA1B2C3\tID%20DRIVER%20LIC\t" + Uri.EscapeDataString("10,20 30,40")));
         }
 
         [Fact]
