@@ -1,5 +1,6 @@
 using System;
 using System.Collections.Generic;
+using System.Linq;
 using System.Reflection;
 using System.Windows.Forms;
 using Xunit;
@@ -23,7 +24,7 @@ namespace LorreTro.Tests
             foreach (Form f in Application.OpenForms) known.Add(f);
             timer.Tick += (s, e) =>
             {
-                foreach (Form f in new List<Form>(EnumerateForms()))
+                foreach (Form f in new List<Form>(Application.OpenForms.Cast<Form>()))
                 {
                     if (known.Contains(f) || !f.Visible) continue;
                     known.Add(f);
@@ -33,11 +34,6 @@ namespace LorreTro.Tests
                 }
             };
             timer.Start();
-        }
-
-        static IEnumerable<Form> EnumerateForms()
-        {
-            foreach (Form f in Application.OpenForms) yield return f;
         }
 
         static string TextOf(Control c)

@@ -31,10 +31,7 @@ namespace LorreTro.Tests
             MyAppSettings.Default.URL = MyAppSettings.Default.TODurl = "http://127.0.0.1:" + ((IPEndPoint)port.LocalEndpoint).Port + "/";
             port.Stop();
             StartupTests.RunSplash();
-            var stmt = new SqlStmt();
-            foreach (string table in new[] { "scan", "stop", "package" })
-                stmt.ExecuteNonQuery("DELETE FROM " + table);
-            return stmt;
+            return new SqlStmt();
         }
 
         static frmPkgScan Open(Global.ModeType mode)

@@ -38,9 +38,6 @@ namespace LorreTro.Tests
             MyAppSettings.Default.URL = Url;
             MyAppSettings.Default.TODurl = Url;
             StartupTests.RunSplash();
-            var stmt = new SqlStmt();
-            foreach (string table in new[] { "scan", "stop", "package" })
-                stmt.ExecuteNonQuery("DELETE FROM " + table);
         }
 
         /// <summary>Commissions on the Configuration screen; returns the messages shown.</summary>

@@ -9,7 +9,8 @@ namespace LorreTro.Tests
     {
         const string Inbox = @"\Application\tpdr\inbox\";
 
-        /// <summary>Runs the splash's startup work, as its first timer tick does.</summary>
+        /// <summary>Runs the splash's startup work, as its first timer tick does, and empties the
+        /// tables the jobs fill.</summary>
         internal static void RunSplash()
         {
             MyAppSettings.Default.Commissioned = false;
@@ -23,6 +24,9 @@ namespace LorreTro.Tests
                 Dialogs.Call(splash, "timer_Tick");
                 Assert.Empty(d.Seen);
             }
+            var stmt = new SqlStmt();
+            foreach (string table in new[] { "scan", "stop", "package" })
+                stmt.ExecuteNonQuery("DELETE FROM " + table);
         }
 
         [Fact]
@@ -45,7 +49,6 @@ namespace LorreTro.Tests
         {
             RunSplash();
             var stmt = new SqlStmt();
-            stmt.ExecuteNonQuery("DELETE FROM stop");
             var when = new DateTime(2026, 3, 4, 5, 6, 7);
             var helper = new SqlHelper();
             helper.Add("eventtime", when);
