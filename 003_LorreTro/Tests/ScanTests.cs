@@ -171,20 +171,28 @@ namespace LorreTro.Tests
             }
         }
 
+        /// <summary>Lines appended to the reader's file are scans, and the reader reads again after
+        /// the keypad has closed.</summary>
         [Fact]
         public void LinesAppendedToScannerInputAreListed()
         {
-            string file = Path.GetTempFileName();
+            string file = Path.GetTempFileName(), keyed = Valid("1Z000000000000001"), last = Valid("1Z000000000000002");
             Environment.SetEnvironmentVariable("SCANNER_INPUT", file);
             try
             {
                 using (var form = Open(Global.ModeType.DRIVER_INBOUND))
                 {
+                    Action<string, int> scan = (lines, count) =>
+                    {
+                        File.AppendAllText(file, lines);
+                        for (DateTime end = DateTime.Now.AddSeconds(10); Listed(form).Count < count && DateTime.Now < end; System.Threading.Thread.Sleep(20))
+                            Application.DoEvents();
+                    };
                     Dialogs.Call(form, "frmPkgScan_Activated");
-                    File.AppendAllText(file, Other + "\n" + OneZ + "\n");
-                    for (DateTime end = DateTime.Now.AddSeconds(10); Listed(form).Count < 2 && DateTime.Now < end; System.Threading.Thread.Sleep(20))
-                        Application.DoEvents();
-                    Assert.Equal(new[] { OneZ, Other }, new[] { Listed(form)[0].ToString(), Listed(form)[1].ToString() });
+                    scan(Other + "\n" + OneZ + "\n", 2);
+                    Key(form, keyed);
+                    scan(last + "\n", 4);
+                    Assert.Equal(new[] { last, keyed, OneZ, Other }, new[] { Listed(form)[0].ToString(), Listed(form)[1].ToString(), Listed(form)[2].ToString(), Listed(form)[3].ToString() });
                     form.Close();
                 }
             }

@@ -6,7 +6,8 @@ namespace LorreTro
     /// <summary>
     /// The one scanner a form uses. StartRead arms a single read; its decode calls the handler,
     /// which takes the data from MyReader.GetNextReaderData() and arms the next read itself.
-    /// After ShutDown every call but InitReader does nothing; InitReader makes a new reader.
+    /// After ShutDown every call but InitReader does nothing; InitReader makes a new reader and
+    /// starts it reading with the handler.
     /// </summary>
     public class BarCode
     {
@@ -14,8 +15,8 @@ namespace LorreTro
 
         public bool InitReader(EventHandler handler)
         {
-            // The handler comes with each StartRead.
             MyReader = new Reader();
+            MyReader.Read(handler);
             return true;
         }
 
