@@ -16,7 +16,7 @@ namespace LorreTro
         public bool InitReader(EventHandler handler)
         {
             MyReader = new Reader();
-            MyReader.Read(handler);
+            StartRead(handler);
             return true;
         }
 
