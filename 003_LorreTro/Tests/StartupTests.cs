@@ -32,6 +32,7 @@ namespace LorreTro.Tests
         [Fact]
         public void SplashCreatesTablesAndImportsStatusCodes()
         {
+            Directory.CreateDirectory(Inbox);
             File.WriteAllText(Inbox + "probe.sql", "DROP TABLE probe;\nCREATE TABLE probe (n int);\nINSERT INTO probe VALUES (7);\n");
             RunSplash();
 
