@@ -12,6 +12,7 @@ Public Class frmConnections
             p.StartInfo.FileName = "\Program Files\DALSALORApps\NetworkConfig\NetworkConfig.exe"
             p.Start()
             p.WaitForExit()
+            p.Dispose()
             frmMain.txtPassword.Text = ""
             lblWiFiWarning.Visible = False
             Me.mnuOK.Enabled = True
@@ -29,6 +30,7 @@ Public Class frmConnections
             p.StartInfo.Arguments = "-r"
             p.Start()
             p.WaitForExit()
+            p.Dispose()
             frmMain.txtPassword.Text = ""
             lblWiFiWarning.Visible = False
             Me.mnuOK.Enabled = True

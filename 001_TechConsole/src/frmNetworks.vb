@@ -71,10 +71,12 @@ Public Class frmNetworks
         ' CreateSubKey opens the key or creates it if missing, so an absent key gives a blank
         ' value instead of an exception. GetValue returns Nothing for a missing value, which
         ' leaves only the label.
-        regKey = Registry.LocalMachine.CreateSubKey("Comm").CreateSubKey("LANNDS1\Parms\Tcpip")
+        regKey = Registry.LocalMachine.CreateSubKey("Comm\LANNDS1\Parms\Tcpip")
         txtDCHP.Text = "Network: " & regKey.GetValue("EnableDHCP")
-        regKey = Registry.LocalMachine.CreateSubKey("Comm").CreateSubKey("NPME\JEDI10_1\Parms\TcpIp")
+        regKey.Close()
+        regKey = Registry.LocalMachine.CreateSubKey("Comm\NPME\JEDI10_1\Parms\TcpIp")
         txtwifidchp.Text = "Wifi: " & regKey.GetValue("EnableDHCP")
+        regKey.Close()
 
     End Sub
 End Class
