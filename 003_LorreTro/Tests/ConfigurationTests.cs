@@ -8,7 +8,7 @@ namespace LorreTro.Tests
     public class ConfigurationTests
     {
         [Fact]
-        public void AdminLoginAcceptsGlobalInAnyCaseOnly()
+        public void AdminLoginAcceptsTheSettingsPasswordInAnyCaseOnly()
         {
             using (var d = new Dialogs())
             using (var login = new frmAdminLogin())
@@ -22,7 +22,34 @@ namespace LorreTro.Tests
                 pwd.Text = "gLoBaL";
                 Dialogs.Call(login, "btnOK_Click");
                 Assert.Equal(DialogResult.OK, login.DialogResult);
+
+                // GLOBAL until the settings name another password.
+                MyAppSettings.Default["AdminPassword"] = "Key42";
+                try
+                {
+                    login.DialogResult = DialogResult.None;
+                    Dialogs.Call(login, "btnOK_Click");
+                    Assert.Equal(DialogResult.None, login.DialogResult);
+                    pwd.Text = "KEY42";
+                    Dialogs.Call(login, "btnOK_Click");
+                    Assert.Equal(DialogResult.OK, login.DialogResult);
+                }
+                finally
+                {
+                    MyAppSettings.Default.RemoveKey("AdminPassword");
+                }
             }
+        }
+
+        [Fact]
+        public void SettingsWithMarkupCharactersAreSavedAndReadBack()
+        {
+            string path = Path.GetTempFileName();
+            var settings = new MyAppSettings(path);
+            settings.LocationName = "Smith & Sons <\"Main\">";
+            settings.Save();
+            Assert.Equal("Smith & Sons <\"Main\">", new MyAppSettings(path).LocationName);
+            File.Delete(path);
         }
 
         [Fact]

@@ -1,3 +1,4 @@
+using System.Collections.Generic;
 using System.Reflection;
 using System.Windows.Forms;
 using NorleRio;
@@ -38,6 +39,7 @@ namespace LorreTro.Tests
         {
             using (var pad = new frmKeyPad())
             {
+                Dialogs.Call(pad, "frmKeyPad_Load");
                 pad.txtEntry.MaxLength = 3;
                 pad.txtEntry.Text = "A";
                 Tap(pad, "B");
@@ -47,6 +49,29 @@ namespace LorreTro.Tests
                 Tap(pad, "Bksp");
                 Assert.Equal("AB", pad.txtEntry.Text);
             }
+        }
+
+        /// <summary>A field's entry type (its Tag) and lower case, as Keypop sets them on the
+        /// keypad, choose its keys.</summary>
+        [Fact]
+        public void KeypadShowsTheKeysItsFieldAsksFor()
+        {
+            var keys = new List<string>();
+            using (var box = new MyTextBox { Tag = "1" })
+            using (new Dialogs(f =>
+            {
+                foreach (ButtonRow row in Dialogs.Field<SIPControl>(f, "sipImage").Rows)
+                    foreach (KeyButton b in row.Buttons)
+                        keys.Add(b.Text);
+                f.Close();
+            }))
+            {
+                new Keypop().Add(box, "Number", false, true);
+                DoubleClick(box);
+            }
+            Assert.DoesNotContain("A", keys);
+            Assert.Contains("7", keys);
+            Assert.Contains("Shft", keys);
         }
     }
 }

@@ -116,6 +116,12 @@ namespace LorreTro.Tests
                 });
                 Assert.Contains(seen, s => s.Contains(Properties.Resources.msgInvalidAccount));
 
+                // Leaving the summary keeps the scan screen open with its packages, unsaved.
+                using (new Dialogs(f => f.BeginInvoke((Action)(() => Dialogs.Call(f, "btnExit_Click")))))
+                    Dialogs.Call(form, "btnConfirm_Click");
+                Assert.Equal(DialogResult.None, form.DialogResult);
+                Assert.Equal(2, Listed(form).Count);
+
                 using (var d = new Dialogs(f => f.BeginInvoke((Action)(() =>
                 {
                     var summary = (frmPickUpSummary)f;

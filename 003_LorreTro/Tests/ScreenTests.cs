@@ -81,5 +81,16 @@ namespace LorreTro.Tests
                 Assert.Contains(d.Seen, s => s.Contains(Resources.msgBluetoothError));
             }
         }
+
+        [Fact]
+        public void ConsigneeMainMenuEndsTheWizard()
+        {
+            using (var f = new frmConsignee())
+            {
+                f.Show();
+                Dialogs.Field<Button>(f, "btnMainMenu").PerformClick();
+                Assert.Equal(DialogResult.Abort, f.DialogResult);
+            }
+        }
     }
 }

@@ -215,6 +215,46 @@ namespace LorreTro.Tests
             Assert.False(Global.SendScans(ref errorMsg));
             Assert.Equal("The key is not valid for location RT0001", errorMsg);
             Assert.Equal(1, new SqlStmt().ExecuteScalar("SELECT count(*) FROM scan"));
+
+            // A refused pick-up stop is kept to be sent again.
+            var helper = new SqlHelper();
+            helper.Add("eventtime", DateTime.Now);
+            new SqlStmt().ExecuteNonQuery(helper.BuildInsert("INSERT INTO stop"));
+            errorMsg = "";
+            Assert.False(Global.SendFinalDelivery(ref errorMsg));
+            Assert.Equal("The key is not valid for location RT0001", errorMsg);
+            Assert.Equal(1, new SqlStmt().ExecuteScalar("SELECT count(*) FROM stop"));
+        }
+
+        [Fact]
+        public void ScansAcceptedOnALaterTryAreSentAndDeleted()
+        {
+            Commission("RT0001");
+            // In front of the server: the first call gets no answer, the next one is passed on.
+            var front = new TcpListener(IPAddress.Loopback, 0);
+            front.Start();
+            MyAppSettings.Default.URL = "http://127.0.0.1:" + ((IPEndPoint)front.LocalEndpoint).Port + "/";
+            StartupTests.RunSplash();
+            Scan("1Z0000000000000066", "VN", DateTime.Now);
+            new Thread(() =>
+            {
+                front.AcceptTcpClient().Close();
+                using (TcpClient client = front.AcceptTcpClient(), server = new TcpClient("127.0.0.1", new Uri(Url).Port))
+                {
+                    new Thread(() => { try { server.GetStream().CopyTo(client.GetStream()); } catch { } client.Close(); }) { IsBackground = true }.Start();
+                    try { client.GetStream().CopyTo(server.GetStream()); } catch { }
+                }
+            }) { IsBackground = true }.Start();
+            string errorMsg = "";
+            try
+            {
+                Assert.True(Global.SendScans(ref errorMsg));
+            }
+            finally
+            {
+                front.Stop();
+            }
+            Assert.Equal(0, new SqlStmt().ExecuteScalar("SELECT count(*) FROM scan"));
         }
 
         [Fact]

@@ -1,4 +1,5 @@
 using System;
+using System.Collections.Generic;
 using System.IO;
 using NorleRio;
 using Xunit;
@@ -10,8 +11,8 @@ namespace LorreTro.Tests
         const string Inbox = @"\Application\tpdr\inbox\";
 
         /// <summary>Runs the splash's startup work, as its first timer tick does, and empties the
-        /// tables the jobs fill.</summary>
-        internal static void RunSplash()
+        /// tables the jobs fill. The messages it shows go to seen; without it, none may show.</summary>
+        internal static void RunSplash(List<string> seen = null)
         {
             MyAppSettings.Default.Commissioned = false;
             // English picks statuscodes.txt (another language looks for statuscodes_xx.txt).
@@ -22,7 +23,8 @@ namespace LorreTro.Tests
             using (var splash = new frmSplash())
             {
                 Dialogs.Call(splash, "timer_Tick");
-                Assert.Empty(d.Seen);
+                if (seen == null) Assert.Empty(d.Seen);
+                else seen.AddRange(d.Seen);
             }
             var stmt = new SqlStmt();
             foreach (string table in new[] { "scan", "stop", "package" })
@@ -32,9 +34,22 @@ namespace LorreTro.Tests
         [Fact]
         public void SplashCreatesTablesAndImportsStatusCodes()
         {
-            Directory.CreateDirectory(Inbox);
-            File.WriteAllText(Inbox + "probe.sql", "DROP TABLE probe;\nCREATE TABLE probe (n int);\nINSERT INTO probe VALUES (7);\n");
             RunSplash();
+            DbFunc.DoSQL("DROP TABLE probe");
+            File.WriteAllText(Inbox + "probe.sql", "CREATE TABLE probe (n int);\nINSERT INTO probe VALUES (7);\n");
+            // A script with a statement that fails is reported and stays in the inbox.
+            File.WriteAllText(Inbox + "broken.sql", "INSERT INTO nosuchtable VALUES (8);\n");
+            var seen = new List<string>();
+            try
+            {
+                RunSplash(seen);
+                Assert.Contains(seen, s => s.Contains(Properties.Resources.msgFailedSQL + " broken.sql"));
+                Assert.True(File.Exists(Inbox + "broken.sql"));
+            }
+            finally
+            {
+                File.Delete(Inbox + "broken.sql");
+            }
 
             foreach (string table in new[] { "country", "services", "statuscodes", "stop", "package", "scan" })
                 Assert.True(DbFunc.TableExists(table), table);
@@ -75,6 +90,15 @@ namespace LorreTro.Tests
             Assert.True(stmt.Read());
             Assert.Equal(last - 1, stmt.fetchInt("stopid"));
             stmt.Close();
+
+            // A query that fails is shown and reads as no rows; the database still answers.
+            using (var d = new Dialogs())
+            {
+                stmt.Execute("SELECT * FROM nosuchtable");
+                Assert.Single(d.Seen);
+            }
+            Assert.False(stmt.Read());
+            Assert.Equal(2, stmt.ExecuteScalar("SELECT count(*) FROM stop"));
 
             stmt.ExecuteNonQuery("DELETE FROM country");
             stmt.ExecuteNonQuery("INSERT INTO country (ctry_code, name, provreq) VALUES ('CA', 'Canada', 1)");

@@ -61,6 +61,8 @@ namespace System.Data.SqlServerCe
 
         public void Close() { sqlite.Close(); }
 
+        public ConnectionState State { get { return sqlite.State; } }
+
         public void Dispose() { sqlite.Dispose(); }
 
         public SqlCeCommand CreateCommand() { return new SqlCeCommand(null, this); }

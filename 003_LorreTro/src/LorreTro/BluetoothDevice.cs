@@ -154,8 +154,8 @@ namespace LorreTro
         /// </summary>
         public BluetoothDeviceInfo[] Discover()
         {
-            BluetoothClient btClient = new BluetoothClient();
-            return System.Linq.Enumerable.ToArray(btClient.DiscoverDevices());  
+            using (BluetoothClient btClient = new BluetoothClient())
+                return System.Linq.Enumerable.ToArray(btClient.DiscoverDevices());  
          }
 
         /// <summary>

@@ -469,7 +469,10 @@ namespace LorreTro
                 if (buildingScanResponse != null)
                 {
                     if (buildingScanResponse.success)
+                    {
+                        bRetVal = true;
                         break;
+                    }
                     else
                     {
                         errorMsg = buildingScanResponse.msgText;
@@ -837,12 +840,14 @@ namespace LorreTro
 
                     if (finalResp != null)
                     {
-                        upd.ExecuteNonQuery(string.Format("DELETE FROM stop WHERE stopid = {0}", stopKey));
-                        upd.ExecuteNonQuery(string.Format("DELETE FROM package WHERE stopid = {0}", stopKey));
                         if (finalResp.success == false)
                         {
                             errorMsg = finalResp.msgText;
+                            bRetVal = false;
+                            break;
                         }
+                        upd.ExecuteNonQuery(string.Format("DELETE FROM stop WHERE stopid = {0}", stopKey));
+                        upd.ExecuteNonQuery(string.Format("DELETE FROM package WHERE stopid = {0}", stopKey));
                         bRetVal = true;
                         break;
                     }
@@ -912,9 +917,10 @@ namespace LorreTro
                             try
                             {
                                 string tmpFn = string.Format(@"{0}TPDR.tmp", Const.RCV_DIR);
-                                stream = new FileStream(tmpFn, FileMode.Create);
-                                stream.Write(bytes, 0, bytes.Length);
-                                stream.Close();
+                                using (stream = new FileStream(tmpFn, FileMode.Create))
+                                {
+                                    stream.Write(bytes, 0, bytes.Length);
+                                }
 
                                 string cabFn = System.IO.Path.ChangeExtension(tmpFn, ".cab");
 

@@ -123,6 +123,7 @@ namespace LorreTro {
                     _callback(f.txtEntry.Text);
                 }
 			}
+			f.Dispose();
 			ctrl.Focus();
 		}
 

@@ -335,5 +335,22 @@ namespace LorreTro {
                 ChangeKey("Country", value);
             }
         }
+        /// <summary>
+        /// Password of the admin login
+        /// </summary>
+        public string AdminPassword
+        {
+            get
+            {
+                return GetKeyDefault("AdminPassword", "GLOBAL");
+            }
+        }
+        public string DatabasePassword
+        {
+            get
+            {
+                return GetKeyDefault("DatabasePassword", "<database-password>");
+            }
+        }
     }
 }

@@ -274,6 +274,7 @@ namespace LorreTro
             this.btnBack.Size = new Size(0x48, 20);
             this.btnBack.TabIndex = 0x1a;
             this.btnBack.Text = "Back";
+            this.btnMainMenu.DialogResult = DialogResult.Abort;
             this.btnMainMenu.Location = new Point(0x87, 3);
             this.btnMainMenu.Name = "btnMainMenu";
             this.btnMainMenu.Size = new Size(0x5b, 20);

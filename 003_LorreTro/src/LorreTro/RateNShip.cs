@@ -223,6 +223,12 @@ namespace LorreTro
 
             }
 
+            ServicesForm.Dispose();
+            ShipperForm.Dispose();
+            ConsigneeForm.Dispose();
+            PackagesForm.Dispose();
+            OverviewForm.Dispose();
+
         }
     }
 }

@@ -251,7 +251,7 @@ namespace LorreTro
             System.IO.Directory.CreateDirectory("\\application\\tpdr\\rcv\\");
             System.IO.Directory.CreateDirectory("\\program files\\vendorapp\\");
 
-			NorleRio.DbFunc.CreateDatabase("\\program files\\vendorapp\\tpdr.sdf", "<database-password>");
+			NorleRio.DbFunc.CreateDatabase("\\program files\\vendorapp\\tpdr.sdf", MyAppSettings.Default.DatabasePassword);
 
             System.IO.DirectoryInfo directoryInfo = new System.IO.DirectoryInfo("\\Application\\tpdr\\inbox\\");
             System.IO.FileInfo[] rgFiles = directoryInfo.GetFiles("*.sql");
@@ -384,7 +384,7 @@ namespace LorreTro
 			lblActTime.Text = DateTime.Now.ToString("t");
 			lblActDate.Text = DateTime.Now.ToString("d");
 	
-			double hr = TimeZone.CurrentTimeZone.GetUtcOffset(DateTime.Now).Hours;
+			double hr = TimeZone.CurrentTimeZone.GetUtcOffset(DateTime.Now).TotalHours;
 
 			string tz;
 			// A negative offset already carries its minus sign, so only zero or a positive offset
@@ -612,9 +612,10 @@ namespace LorreTro
         {
             // Width and height are reduced by one so the right and bottom edges fall inside the
             // client area. For example, a 100 by 50 panel is outlined from 0,0 to 99,49.
-            e.Graphics.DrawRectangle(new System.Drawing.Pen(System.Drawing.Color.Black),
-                new System.Drawing.Rectangle(0, 0, this.ClientRectangle.Width - 1,
-                this.ClientRectangle.Height - 1));
+            using (System.Drawing.Pen pen = new System.Drawing.Pen(System.Drawing.Color.Black))
+                e.Graphics.DrawRectangle(pen,
+                    new System.Drawing.Rectangle(0, 0, this.ClientRectangle.Width - 1,
+                    this.ClientRectangle.Height - 1));
             base.OnPaint(e);
         }
 

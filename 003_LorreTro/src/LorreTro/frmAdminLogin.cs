@@ -28,8 +28,8 @@ namespace LorreTro {
         // OK button click event
         //
         private void btnOK_Click(object sender, EventArgs e) {
-            // password is global for 2-WAY
-            if (txtAdminPwd.Text.ToUpper().Trim() == "GLOBAL") {
+            // password is global for 2-WAY, kept in the settings
+            if (txtAdminPwd.Text.ToUpper().Trim() == MyAppSettings.Default.AdminPassword.ToUpper()) {
                 DialogResult = DialogResult.OK;
             } else {
                 Global.PlayAlarm(Global.SoundTypes.ERROR);

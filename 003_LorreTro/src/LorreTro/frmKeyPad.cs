@@ -36,14 +36,13 @@ namespace LorreTro
 		{
 			InitializeComponent();
             ShiftPress = false;
-            // The rows are chosen from entryType and lower as they hold at this point. Changing
-            // either later does not rebuild the keyboard.
-            SetupImageSIP();
 		}
 
 		private void frmKeyPad_Load(object sender, System.EventArgs e)
 		{
-
+            // The rows are chosen from entryType and lower as the caller set them before showing
+            // the keypad.
+            SetupImageSIP();
 		}
 
 		/// <summary>
@@ -238,14 +237,15 @@ namespace LorreTro
             {
                 if (txtEntry.Text.Length > 0)
                 {
-                 	// Removes the character before the caret plus any selection. "ABCD" with the
+                 	// Removes the selection, or else the character before the caret. "ABCD" with the
                  	// caret at 2 and nothing selected becomes "ACD" with the caret at 1. With the
-                 	// caret at 1 and "BC" selected, three characters go from index 0, leaving "D".
+                 	// caret at 1 and "BC" selected, "BC" goes, leaving "AD" with the caret at 1.
                  	int cursor = txtEntry.SelectionStart;
                     if (cursor > 0)
                     {
-                        txtEntry.Text = txtEntry.Text.Remove(txtEntry.SelectionStart-1, txtEntry.SelectionLength+1);
-                        cursor--;
+                        int length = txtEntry.SelectionLength;
+                        txtEntry.Text = txtEntry.Text.Remove(length > 0 ? cursor : cursor - 1, length > 0 ? length : 1);
+                        if (length == 0) cursor--;
 
                         if (cursor < txtEntry.Text.Length)
                             txtEntry.Select(cursor, 0);

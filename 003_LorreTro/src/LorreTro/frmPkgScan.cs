@@ -372,7 +372,7 @@ namespace LorreTro
                 frmPickUpSummary dlg = null;
 
                 // A customer pick-up first needs the summary dialog, which must return Yes. Any
-                // other result skips the save, but the form still closes with OK.
+                // other result skips the save and keeps the form open with its packages.
                 if (Global.ScanMode == Global.ModeType.CUSTOMER_OUTBOUND)
                 {
                     bc.ShutDown();
@@ -454,9 +454,10 @@ namespace LorreTro
                     stmt.Close();
 
                     Global.Communicate();                                      
+                    DialogResult = DialogResult.OK;
                 }
 
-                DialogResult = DialogResult.OK;
+                if (dlg != null) dlg.Dispose();
             }
         }
 

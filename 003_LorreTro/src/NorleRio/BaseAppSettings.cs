@@ -2,6 +2,7 @@ using System;
 using System.Collections;
 using System.IO;
 using System.Reflection;
+using System.Security;
 using System.Xml;
 using System.Text;
 
@@ -130,7 +131,7 @@ namespace NorleRio {
 		}
 
 		public int GetKeyDefault(string key, int defValue) {
-			int result = 0;
+			int result = defValue;
 			try {
 				result = Convert.ToInt32(GetKeyDefault(key, defValue.ToString()));
 			} catch {}
@@ -138,7 +139,7 @@ namespace NorleRio {
 		}
 
 		public double GetKeyDefault(string key, double defValue) {
-			double result = 0;
+			double result = defValue;
 			try {
 				result = Convert.ToDouble(GetKeyDefault(key, defValue.ToString()));
 			} catch {}
@@ -154,7 +155,7 @@ namespace NorleRio {
 
 				IDictionaryEnumerator idict = _list.GetEnumerator();
 				while (idict.MoveNext()) {
-					stream.WriteLine("\t\t<add key=\"{0}\" value=\"{1}\" />", idict.Key.ToString(), idict.Value);
+					stream.WriteLine("\t\t<add key=\"{0}\" value=\"{1}\" />", SecurityElement.Escape(idict.Key.ToString()), SecurityElement.Escape(Convert.ToString(idict.Value)));
 				}
 
 				stream.WriteLine("\t</appSettings>");

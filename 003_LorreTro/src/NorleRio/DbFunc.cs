@@ -56,7 +56,7 @@ namespace NorleRio {
 		};
 
 		public static Platform GetPlatform() {
-			string platform=" ";
+			string platform="".PadRight(128);
 			string strpform="";
             
 			OperatingSystem os = Environment.OSVersion;
@@ -149,10 +149,10 @@ namespace NorleRio {
 		}
 
 		/// <summary>
-		/// Connects to the database.
+		/// Connects to the database, again after the connection was closed.
 		/// </summary>
 		public static SqlCeConnection CreateConnection() {
-			if (connDb == null) {
+			if (connDb == null || connDb.State == System.Data.ConnectionState.Closed) {
 				connDb = new SqlCeConnection(connStr);
                 connDb.Open();
             }
@@ -160,27 +160,30 @@ namespace NorleRio {
 		}
 
 		/// <summary>
-		/// Execute an SQL command
+		/// Execute an SQL command; false if it failed
 		/// </summary>
-		public static void DoSQL(string sqlString) {
+		public static bool DoSQL(string sqlString) {
 			try {
 				CreateConnection();
-				SqlCeCommand cmd = connDb.CreateCommand();
-				cmd.CommandText = sqlString;
-				cmd.ExecuteNonQuery();
-				cmd.Dispose();
+				using (SqlCeCommand cmd = connDb.CreateCommand()) {
+					cmd.CommandText = sqlString;
+					cmd.ExecuteNonQuery();
+				}
+				return true;
 			} catch {
+				return false;
 			}
 		}
 
 		/// <summary>
 		/// Execute an entire file of sql commands.
 		/// Sql is one command per line.
-		/// Returns true if file exists, false if not
+		/// Returns true if file exists and every command in it ran, false if not
 		/// </summary>
 		/// <param name="fileName">path to the sql file</param>
 		public static bool ProcessSQL(string fileName) {
 			bool fileExists = false;
+			bool allRan = true;
 			if (File.Exists(fileName)) {
 				fileExists = true;
 				StreamReader txtFile = new StreamReader(fileName);
@@ -194,15 +197,15 @@ namespace NorleRio {
 
 					if (sqlString == null) {break;}
 
-					sqlString = sqlString.Replace(";","");
+					sqlString = sqlString.TrimEnd(new char[] {}).TrimEnd(';');
 					sqlString = sqlString.TrimEnd(new char[] {});
-					if (sqlString.Length > 0) {
-						DoSQL(sqlString);
+					if (sqlString.Length > 0 && !DoSQL(sqlString)) {
+						allRan = false;
 					}
 				}
 				txtFile.Close();
 			}
-			return fileExists;
+			return fileExists && allRan;
 		}
 
 		/// <summary>
@@ -241,7 +244,8 @@ namespace NorleRio {
 				exists = rs.Read();
 				rs.Close();
 				cmd.Dispose();
-			} catch {
+			} catch (Exception e) {
+				MessageBox.Show(e.Message);
 			}
 			return exists;
 		}

@@ -12,9 +12,12 @@ namespace NorleRio
         SqlCeCommand cmd;			/* Command to perform */
         SqlCeDataReader rdr;	/* Data Reader for fetching */
 
+        /// <summary>
+        /// False at the end of the rows, and when the last Execute failed.
+        /// </summary>
         public bool Read()
         {
-            return rdr.Read();
+            return rdr != null && rdr.Read();
         }
 
         public SqlCeDataReader reader
@@ -150,7 +153,7 @@ namespace NorleRio
             catch (Exception ex)
             {
                 // On failure the command and connection are dropped so the next Execute builds a
-                // fresh command; the error is only shown, so rdr stays null and Read will throw.
+                // fresh command; the error is shown, and rdr stays null, so Read returns false.
                 if (cmd != null)
                 {
                     cmd.Dispose();
@@ -181,11 +184,11 @@ namespace NorleRio
 			// Returns 0 when the statement fails, which callers cannot tell apart from zero
 			// affected rows.
 			int rowsRetrieved = 0;
+			// A command of its own, so the command held for an open reader stays.
+			SqlCeCommand cmd = null;
 			try
 			{
                 SqlCeConnection conn = DbFunc.CreateConnection();
-                // Replaces any command held for an open reader, so calling this between Execute
-                // and Close disposes the reader's command.
                 cmd = new SqlCeCommand(cmdStr, conn);
 
 				rowsRetrieved = cmd.ExecuteNonQuery();
@@ -208,6 +211,7 @@ namespace NorleRio
         public int ExecuteScalar(string cmdStr)
         {
             int rowsRetrieved = 0;
+            SqlCeCommand cmd = null;
             try
             {
                 SqlCeConnection conn = DbFunc.CreateConnection();
