@@ -46,7 +46,7 @@ namespace LorreTro
             // checked.
             if (((Global.IsControlPopulated(this.txtName, Resources.msgInvalidName) && Global.IsControlPopulated(this.txtAttn, Resources.msgInvalidAttn)) && (Global.IsControlPopulated(this.txtAddr1, Resources.msgInvalidAddress) && Global.IsControlPopulated(this.txtCity, Resources.msgInvalidCity))) && (Global.IsControlPopulated(this.cboCountry, Resources.msgInvalidCountry) && Global.IsControlPopulated(this.txtPhone, Resources.msgInvalidPhone)))
             {
-                base.DialogResult = DialogResult.OK;
+                this.DialogResult = DialogResult.OK;
             }
         }
 
@@ -92,7 +92,7 @@ namespace LorreTro
             this.cboProv = new ComboBox();
             this.cboCountry = new ComboBox();
             this.lblCountry = new Label();
-            base.SuspendLayout();
+            this.SuspendLayout();
             this.lblConsignee.Font = new Font("Tahoma", 11f, FontStyle.Bold);
             this.lblConsignee.Location = new Point(3, 5);
             this.lblConsignee.Name = "lblConsignee";
@@ -182,34 +182,34 @@ namespace LorreTro
             this.lblCountry.Name = "lblCountry";
             this.lblCountry.Size = new Size(75, 20);
             this.lblCountry.Text = "Country";
-            base.AutoScaleDimensions = new SizeF(96f, 96f);
-            base.AutoScaleMode = AutoScaleMode.Dpi;
-            base.AutoScroll = true;
-            base.ClientSize = new Size(240, 268);
-            base.Controls.Add(this.cboCountry);
-            base.Controls.Add(this.lblCountry);
-            base.Controls.Add(this.cboProv);
-            base.Controls.Add(this.lblAttn);
-            base.Controls.Add(this.txtAttn);
-            base.Controls.Add(this.btnNext);
-            base.Controls.Add(this.btnMainMenu);
-            base.Controls.Add(this.btnBack);
-            base.Controls.Add(this.txtPhone);
-            base.Controls.Add(this.lblPhone);
-            base.Controls.Add(this.txtPostalCode);
-            base.Controls.Add(this.lblPostalCode);
-            base.Controls.Add(this.lblProv);
-            base.Controls.Add(this.txtCity);
-            base.Controls.Add(this.lblCity);
-            base.Controls.Add(this.txtAddr1);
-            base.Controls.Add(this.lblAddr1);
-            base.Controls.Add(this.txtName);
-            base.Controls.Add(this.lblName);
-            base.Controls.Add(this.lblConsignee);
-            base.Menu = this.mainMenu;
-            base.Name = "frmConsignee";
+            this.AutoScaleDimensions = new SizeF(96f, 96f);
+            this.AutoScaleMode = AutoScaleMode.Dpi;
+            this.AutoScroll = true;
+            this.ClientSize = new Size(240, 268);
+            this.Controls.Add(this.cboCountry);
+            this.Controls.Add(this.lblCountry);
+            this.Controls.Add(this.cboProv);
+            this.Controls.Add(this.lblAttn);
+            this.Controls.Add(this.txtAttn);
+            this.Controls.Add(this.btnNext);
+            this.Controls.Add(this.btnMainMenu);
+            this.Controls.Add(this.btnBack);
+            this.Controls.Add(this.txtPhone);
+            this.Controls.Add(this.lblPhone);
+            this.Controls.Add(this.txtPostalCode);
+            this.Controls.Add(this.lblPostalCode);
+            this.Controls.Add(this.lblProv);
+            this.Controls.Add(this.txtCity);
+            this.Controls.Add(this.lblCity);
+            this.Controls.Add(this.txtAddr1);
+            this.Controls.Add(this.lblAddr1);
+            this.Controls.Add(this.txtName);
+            this.Controls.Add(this.lblName);
+            this.Controls.Add(this.lblConsignee);
+            this.Menu = this.mainMenu;
+            this.Name = "frmConsignee";
             this.Text = "Customer";
-            base.ResumeLayout(false);
+            this.ResumeLayout(false);
         }
     }
 }

@@ -49,7 +49,7 @@ namespace LorreTro
                 // reaches the caller.
                 this.account = this.txtAccount.Text.Trim();
                 // Setting DialogResult closes the form when it is shown modally.
-                base.DialogResult = DialogResult.OK;
+                this.DialogResult = DialogResult.OK;
             }
         }
 
@@ -76,7 +76,7 @@ namespace LorreTro
             this.picTitle = new PictureBox();
             this.txtAccount = new MyTextBox();
             this.btnConfirm = new PictureButton();
-            base.SuspendLayout();
+            this.SuspendLayout();
             this.lblDescription.Location = new Point(10, 76);
             this.lblDescription.Name = "lblDescription";
             this.lblDescription.Size = new Size(223, 40);
@@ -105,20 +105,20 @@ namespace LorreTro
             this.btnConfirm.TabIndex = 14;
             this.btnConfirm.Text = "CONFIRM";
             this.btnConfirm.Click += new EventHandler(this.btnConfirm_Click);
-            base.AutoScaleDimensions = new SizeF(96f, 96f);
-            base.AutoScaleMode = AutoScaleMode.Dpi;
-            base.AutoScroll = true;
-            base.ClientSize = new Size(240, 294);
-            base.ControlBox = false;
-            base.Controls.Add(this.picTitle);
-            base.Controls.Add(this.txtAccount);
-            base.Controls.Add(this.btnConfirm);
-            base.Controls.Add(this.lblDescription);
-            base.Controls.Add(this.lblEnterAccount);
-            base.Name = "frmEnterAccount";
+            this.AutoScaleDimensions = new SizeF(96f, 96f);
+            this.AutoScaleMode = AutoScaleMode.Dpi;
+            this.AutoScroll = true;
+            this.ClientSize = new Size(240, 294);
+            this.ControlBox = false;
+            this.Controls.Add(this.picTitle);
+            this.Controls.Add(this.txtAccount);
+            this.Controls.Add(this.btnConfirm);
+            this.Controls.Add(this.lblDescription);
+            this.Controls.Add(this.lblEnterAccount);
+            this.Name = "frmEnterAccount";
             this.Text = "UPS RETAIL";
-            base.Load += new EventHandler(this.frmEnterAccount_Load);
-            base.ResumeLayout(false);
+            this.Load += new EventHandler(this.frmEnterAccount_Load);
+            this.ResumeLayout(false);
         }
 
         private void txtAccount_KeyPress(object sender, KeyPressEventArgs e)
