@@ -34,7 +34,7 @@ namespace LorreTro
         }
 
         /// <summary>
-        /// Nسzev pليstroje na portu
+        /// Název přístroje na portu
         /// </summary>
         public String Name
         {
@@ -43,7 +43,7 @@ namespace LorreTro
         }
 
         /// <summary>
-        /// Datovâ stream poslednيho pليpojenيho portu
+        /// Datový stream posledního připojeného portu
         /// </summary>
         public Stream DeviceStream
         {
