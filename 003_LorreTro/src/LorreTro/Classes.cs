@@ -271,22 +271,19 @@ namespace LorreTro {
 
         public RateObject[] CalculateAllServices(Package[] packages, out string errMesg) {
             List<RateObject> ro = new List<RateObject>();
-            RateObject[] rates = null;
 
             errMesg = "";
 
             foreach ( string serviceCode in mServiceCodes ) {
-                string svcname;
+                string serviceError;
                 // The per-service error message is discarded, so services that cannot carry every
                 // package are silently left out. errMesg is always empty on return.
-                RateObject r = CalculateRate(packages, serviceCode, out svcname);
+                RateObject r = CalculateRate(packages, serviceCode, out serviceError);
                 if (r != null) {
                     ro.Add(r);
                 }
             }
-            rates = ro.ToArray();
-
-            return rates;
+            return ro.ToArray();
         }
     }
 

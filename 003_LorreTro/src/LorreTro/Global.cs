@@ -435,8 +435,7 @@ namespace LorreTro
             if (trackno != null)
                 sql += string.Format(" and trackno = '{0}'", trackno.Replace("'", "''"));
 
-            int result = stmt.ExecuteScalar(sql);
-            return result;
+            return stmt.ExecuteScalar(sql);
         }
 
         public static int GetPackageCount(NorleRio.SqlStmt stmt, int stopkey, bool novoids)
@@ -700,8 +699,7 @@ namespace LorreTro
                     {
                         foreach (XmlInvItem item in invResp.invItems)
                         {
-                            var Today = DateTime.Today;
-                            int NumOfDays = Today.Subtract(item.scanTime.Date).Days;
+                            int NumOfDays = DateTime.Today.Subtract(item.scanTime.Date).Days;
 
                             ListViewItem lvItem = new ListViewItem(NumOfDays.ToString());
                             lvItem.SubItems.Add(item.trackNum);

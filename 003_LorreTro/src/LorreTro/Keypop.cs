@@ -53,8 +53,8 @@ namespace LorreTro {
 		/// <param name="ctrl"></param>
 		/// <param name="text"></param>
         public void Add(NorleRio.MyTextBox ctrl, string text, bool pass, bool lowerC, CallbackDelegate callback) {
-			((NorleRio.MyTextBox)ctrl).MyDoubleClick += new EventHandler(TextBox_Popup);
-			ctrls.Add(new KeyPopup(ctrl, text, pass, ((TextBox)ctrl).MaxLength, lowerC, callback));
+			ctrl.MyDoubleClick += new EventHandler(TextBox_Popup);
+			ctrls.Add(new KeyPopup(ctrl, text, pass, ctrl.MaxLength, lowerC, callback));
 		}
 
 		public void Add(NorleRio.MyTextBox ctrl, string text, bool pass, bool lowerC) {

@@ -242,15 +242,15 @@ namespace LorreTro {
         {
             get
             {
-                string Locale = "";
+                string location = "";
                 try
                 {
-                    Locale = GetKeyDefault("Location", "");
+                    location = GetKeyDefault("Location", "");
                 }
                 catch
                 {
                 }
-                return Locale;
+                return location;
             }
             set
             {

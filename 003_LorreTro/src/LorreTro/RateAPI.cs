@@ -179,7 +179,7 @@ namespace LorreTro
                 catch (System.Web.Services.Protocols.SoapException sEx)
                 {
                     // The message text is taken from the last child element of the fault detail.
-                    errMessage = @sEx.Detail.LastChild.InnerText;
+                    errMessage = sEx.Detail.LastChild.InnerText;
                     errTitle = Properties.Resources.msgRatingProblem;
                     retries = 0;
                 }

@@ -28,7 +28,7 @@ namespace LorreTro
             DialogResult Result = DialogResult.OK;
 
             string Message;
-            string ServiceName;
+            string ErrorTitle;
             string Province = "";
             int Step = 0;
 
@@ -149,7 +149,7 @@ namespace LorreTro
                             ShipToType ShipTo = ShipAPI.BuildShipToType(ConsigneeForm.txtName.Text, ConsigneeForm.txtAttn.Text, ConsigneeForm.txtAddr1.Text, ConsigneeForm.txtCity.Text, ConsigneeForm.txtPostalCode.Text, Province, ConsigneeForm.txtPhone.Text, ((CountryObj)ConsigneeForm.cboCountry.SelectedItem).Code);
                             ShipmentResponse Response;
 
-                            bool ShipSuccess = ShipAPI.ProcessShipment(ShipTo, ShipFrom, PackagesForm.packages.ToArray(), SelectedRate.Code, ShipperForm.txtDesc.Text, out Response, out ServiceName, out Message);
+                            bool ShipSuccess = ShipAPI.ProcessShipment(ShipTo, ShipFrom, PackagesForm.packages.ToArray(), SelectedRate.Code, ShipperForm.txtDesc.Text, out Response, out ErrorTitle, out Message);
                             // When the call itself succeeds, the service's status code still
                             // decides the outcome. Only "1" counts as success, and its description
                             // replaces Message for the error box.
@@ -157,7 +157,7 @@ namespace LorreTro
                             {
                                 // This title is shown only when the status code is not "1". It
                                 // appears together with the service's status description.
-                                ServiceName = Resources.msgException;
+                                ErrorTitle = Resources.msgException;
                                 Message = Response.Response.ResponseStatus.Description;
                                 ShipSuccess = (Response.Response.ResponseStatus.Code == "1");
                             }
@@ -203,7 +203,7 @@ namespace LorreTro
                                 // 3, and Ignore stops the automatic step change below.
                                 Result = DialogResult.Ignore;
                                 Step = 3;
-                                MessageBox.Show(Message, ServiceName, MessageBoxButtons.OK,
+                                MessageBox.Show(Message, ErrorTitle, MessageBoxButtons.OK,
                                                 MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1);
                             }
                         }

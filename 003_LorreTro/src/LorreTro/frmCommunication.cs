@@ -176,7 +176,7 @@ namespace LorreTro
                 }
                 else
                 {
-                    lstInfo.Items.Insert(lstInfo.Items.Count, m.Substring(0));
+                    lstInfo.Items.Insert(lstInfo.Items.Count, m);
                     m = "";
                 }
             }

@@ -145,7 +145,7 @@ namespace LorreTro
 			CommissionResponse response = null;
 			// Up to four attempts are made; the loop stops at the first non-null response, even
 			// one reporting failure, so only exceptions or null replies cause a retry.
-			for (int ndx = 0; ndx < 4; ndx++)
+			for (int ndx = 0; ndx < Global.Const.MAX_RETRIES; ndx++)
 			{
 				// Cleared on each pass so only the last attempt's exception is reported, and only
 				// if that attempt also failed.

@@ -80,15 +80,15 @@ namespace LorreTro
 			int buttonWidth = 17;
 			// For NUMERIC the letter rows A to Y are left out entirely, leaving Backspace and the
 			// digit rows.
-			ButtonRow tabRowImage;
+			ButtonRow row1Image;
 
 			// First row (optional)
             if (entryType != Keypop.EntryType.NUMERIC)
             {
-                tabRowImage = new ButtonRow(new string[] { "A", "B", "C", "D", "E" },
+                row1Image = new ButtonRow(new string[] { "A", "B", "C", "D", "E" },
                     buttonWidth, 0);
-                tabRowImage.Space = 1;
-                foreach (KeyButton b in tabRowImage.Buttons)
+                row1Image.Space = 1;
+                foreach (KeyButton b in row1Image.Buttons)
                 {
                     {
                         b.Image = tmpKey;
@@ -96,7 +96,7 @@ namespace LorreTro
                     }
                 }
 
-                sipImage.Rows.Add(tabRowImage);
+                sipImage.Rows.Add(row1Image);
 
                 // Second row.
                 ButtonRow row2Image = new ButtonRow(new string[] { "F", "G", "H", "I", "J" },
@@ -216,7 +216,7 @@ namespace LorreTro
 
             sipImage.Rows.Add(row8Image);
 
-            sipImage.ButtonClick += new ButtonClickEventHandler(sipFull_ButtonClick);
+            sipImage.ButtonClick += new ButtonClickEventHandler(sipImage_ButtonClick);
 
             this.Controls.Add(sipImage);
 		}
@@ -231,7 +231,7 @@ namespace LorreTro
 		/// TextBox's own MaxLength applies, so the length check below does that work. Assigning
 		/// Text resets the caret, which is why each branch reselects.
 		/// </summary>
-		private void sipFull_ButtonClick(object sender, ButtonClickEventArgs e)
+		private void sipImage_ButtonClick(object sender, ButtonClickEventArgs e)
 		{
             if(e.Button.Text == "Bksp")
             {

@@ -4,7 +4,7 @@ using System.Windows.Forms;
 namespace LorreTro
 {
 	/// <summary>
-	/// Summary description for FormsOverview.
+	/// Summary description for frmOverview.
 	/// </summary>
 	public class frmOverview : System.Windows.Forms.Form
 	{

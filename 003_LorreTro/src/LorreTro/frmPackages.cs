@@ -37,7 +37,7 @@ namespace LorreTro
         {
             // A packing type not in the current country's list gives -1, which clears the combo
             // selection.
-            int i = this.cboPackageType.Items.IndexOf((PackType)packages[currNdx].PackingType);
+            int i = this.cboPackageType.Items.IndexOf(packages[currNdx].PackingType);
             this.cboPackageType.SelectedIndex = i;
             this.lblTotalPackages.Text = String.Format("TOTAL PKGS: {0}", packages.Count);
             // Shown one-based.

@@ -204,10 +204,10 @@ namespace LorreTro
         /// </summary>
         private void BarcodeRead(object sender, System.EventArgs evh)
         {
-            Symbol.Barcode.ReaderData TReaderData = bc.MyReader.GetNextReaderData();
-            if (TReaderData.Result == Symbol.Results.SUCCESS)
+            Symbol.Barcode.ReaderData readerData = bc.MyReader.GetNextReaderData();
+            if (readerData.Result == Symbol.Results.SUCCESS)
             {
-                AddBarcode(TReaderData.Text);
+                AddBarcode(readerData.Text);
                 bc.StartRead(new EventHandler(this.BarcodeRead));
             }
         }        
@@ -276,9 +276,9 @@ namespace LorreTro
             // Duplicates are checked by exact tracking-number match. A repeat scan is dropped
             // without a message, but the success sound has already played.
             bool found = false;
-            foreach (TrackObj ListBoxItem in lstTracking.Items)
+            foreach (TrackObj trackObj in lstTracking.Items)
             {
-                if (ListBoxItem.TrackNo == trackno)
+                if (trackObj.TrackNo == trackno)
                 {
                     found = true;
                     break;
@@ -434,18 +434,18 @@ namespace LorreTro
                         }
                     }
 
-                    foreach (TrackObj ListBoxItem in lstTracking.Items)
+                    foreach (TrackObj trackObj in lstTracking.Items)
                     {
                         // The helper is reused across the loop, so it must be cleared before each
                         // row or columns from the previous row would carry over.
                         helper.Clear();
-                        helper.Add("trackno", ListBoxItem.TrackNo);
+                        helper.Add("trackno", trackObj.TrackNo);
                         helper.Add("eventtime", dt);
-                        helper.Add("status", ListBoxItem.Status, true, false);
+                        helper.Add("status", trackObj.Status, true, false);
                         if (Global.ScanMode == Global.ModeType.CUSTOMER_OUTBOUND)
                         {
                             helper.Add("stopid", insertedStopID);
-                            helper.Add("account", ListBoxItem.AcctNo);
+                            helper.Add("account", trackObj.AcctNo);
                             helper.Add("remarks", IDRemarks);
                         }
                         
@@ -472,7 +472,7 @@ namespace LorreTro
             frmKeyPad KeyPad = new frmKeyPad();
             KeyPad.SetCaption(Properties.Resources.msgEnterTrackNo);
             DialogResult result = KeyPad.ShowDialog();
-            string test = KeyPad.txtEntry.Text;
+            string trackno = KeyPad.txtEntry.Text;
             KeyPad.Dispose();
             KeyPad = null;
             bc.InitReader(new System.EventHandler(this.BarcodeRead));
@@ -480,7 +480,7 @@ namespace LorreTro
             
             if (result == DialogResult.OK)
             {
-                AddBarcode(test);
+                AddBarcode(trackno);
             }
         }
 

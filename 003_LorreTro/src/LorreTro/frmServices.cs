@@ -5,7 +5,7 @@ using System.Windows.Forms;
 namespace LorreTro
 {
 	/// <summary>
-	/// Summary description for FormsServices.
+	/// Summary description for frmServices.
 	/// </summary>
 	public class frmServices : System.Windows.Forms.Form
 	{

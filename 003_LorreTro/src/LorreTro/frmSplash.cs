@@ -625,9 +625,9 @@ namespace LorreTro
         /// <summary>
         /// The first argument is shown as the message body and the second as the window title.
         /// </summary>
-        static public DialogResult Show(string caption, string title)
+        static public DialogResult Show(string message, string title)
         {
-		    return MessageBox.Show( caption, title,
+		    return MessageBox.Show( message, title,
             MessageBoxButtons.OK, MessageBoxIcon.Exclamation,
             MessageBoxDefaultButton.Button1);
         }

@@ -210,7 +210,7 @@ namespace NorleRio
         }
         public int ExecuteScalar(string cmdStr)
         {
-            int rowsRetrieved = 0;
+            int result = 0;
             SqlCeCommand cmd = null;
             try
             {
@@ -219,7 +219,7 @@ namespace NorleRio
 
                 // The cast needs the first column to be an Int32; a NULL or other type throws and
                 // is reported, returning 0.
-                rowsRetrieved = (int)cmd.ExecuteScalar();
+                result = (int)cmd.ExecuteScalar();
             }
             catch (Exception ex)
             {
@@ -234,7 +234,7 @@ namespace NorleRio
                 cmd = null;
 
             }
-            return rowsRetrieved;
+            return result;
         }
 
         /// <summary>
